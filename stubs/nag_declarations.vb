@@ -81,8 +81,10 @@ Module nag_declarations
         Dim rows As New List(Of Double())
         Dim means As New List(Of Double)
         Dim effects As New List(Of Double)
-        Dim ends(terms.Count + 1), starts(terms.Count - 1) As Integer
-        Dim se(terms.Count + 1) As Double
+        ' Blocks row when there are blocks, a row per term, then Residual and Total.
+        mterm = If(nblock > 1, 1, 0) + terms.Count + 2
+        Dim ends(mterm - 1), starts(terms.Count - 1) As Integer
+        Dim se(mterm - 1) As Double
         Dim cells(terms.Count - 1, n - 1) As Integer
         Dim fit(n - 1) As Double
         For i = 0 To n - 1
@@ -130,8 +132,6 @@ Module nag_declarations
                 fit(i) = fit(i) + effects(starts(k) + cells(k, i))
             Next i
             ends(k) = means.Count
-            ' The standard error of a difference is sqrt(se(k) * residual MS), once that is known.
-            se(k) = 2 / per
             rows.Add(New Double() {df, ss, 0, 0, 0})
         Next k
         tdf = If(irdf = 0, n - 1, n - irdf)
@@ -158,19 +158,17 @@ Module nag_declarations
             row(4) = 1 - MathNet.Numerics.Distributions.FisherSnedecor.CDF(row(0), rdf, row(3))
         Next row
         For k = 0 To terms.Count - 1
-            se(k) = Math.Sqrt(se(k) * rms)
+            ' A mean of term k is taken over n / (its number of means) observations.
+            se(k) = Math.Sqrt(2 * rms * (ends(k) - starts(k)) / n)
         Next k
         rows.Add(New Double() {rdf, rss, rms, 0, 0})
         rows.Add(New Double() {tdf, tss, 0, 0, 0})
 
-        mterm = rows.Count
         maxt = means.Count
         Dim flat As New List(Of Double)
         For Each row As Double() In rows
             flat.AddRange(row)
         Next row
-        ReDim Preserve ends(mterm - 1)
-        ReDim Preserve se(mterm - 1)
         table = Unmanaged(flat.ToArray())
         tmean = Unmanaged(means.ToArray())
         e = Unmanaged(effects.ToArray())
