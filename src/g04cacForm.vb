@@ -154,164 +154,166 @@ Friend Class g04cacForm
 
         ' open the data file
         FileOpen(1, fileNameText.Text, OpenMode.Input)
+        Try
 
-        ' read and discard header information.
-        prompt = LineInput(1)
-
-
-        'write results header
-        ResultsList.Items.Add("")
-        ResultsList.Items.Add("g04cac Example Program Results")
-
-        'read values of n, nblock and nfac
-        Input(1, n)
-        Input(1, nblock)
-        Input(1, nfac)
-        Input(1, inter)
-
-
-        ' LineInput drops the rest of the line after the last value read by Input, so the next
-        ' Input starts on a fresh line.
-        prompt = LineInput(1)
-
-
-        ' The bounds on n and nfac match the fixed arrays: dep and res hold 54 values (0 to 53)
-        ' and ifr holds 2. Larger input would overflow them.
-        If n <= 54 And nblock <= 3 And nfac <= 2 Then
-
-
-            'read the values of the numbers of levels of factors
-            For j = 0 To nfac - 1
-                'read current element of ifr
-                Input(1, ifr(j))
-            Next j
-
-            ' The first call ends the line of factor levels, and the second skips the header line
-            ' before the dependent values.
-            prompt = LineInput(1)
+            ' read and discard header information.
             prompt = LineInput(1)
 
-            'read the values of the dependent variable.
-            For j = 0 To n - 1
-                'read current element of dep
-                Input(1, dep(j))
-            Next j
+
+            'write results header
+            ResultsList.Items.Add("")
+            ResultsList.Items.Add("g04cac Example Program Results")
+
+            'read values of n, nblock and nfac
+            Input(1, n)
+            Input(1, nblock)
+            Input(1, nfac)
+            Input(1, inter)
 
 
-            'calculate the ANOVA table and the treatment means
-            irdf = 0
+            ' LineInput drops the rest of the line after the last value read by Input, so the next
+            ' Input starts on a fresh line.
+            prompt = LineInput(1)
 
-            'Call g04cac
-            nag_declarations.g04cac(n, dep, nfac, ifr, nblock, inter, irdf, mterm, tablePtr _
-            , tmeanPtr, maxt, ePtr, imeanPtr, semeanPtr, bmeanPtr, res, ifail)
-            ' see if g04cac has worked
-            If ifail.code = nag_declarations.x04ncc("NE_NOERROR") Then
-                'copy the output from g04cac to managed variables
-                'so they can be manipulated by .net
-                ReDim sd(mterm * 5 - 1)
-                ' Every size comes from mterm and maxt as returned by g04cac. All copies must
-                ' finish before g04czc frees these buffers.
-                ReDim tm(maxt - 1)
-                ReDim eMat(maxt - 1)
-                ReDim lsed(mterm - 1)
-                ReDim edtd(mterm - 1)
-                ReDim trtmsd(nblock)
-                ' The ANOVA table is mterm rows of 5 columns, stored row by row, so row r, column
-                ' c is at r*5+c. For example, mterm = 4 gives 20 values.
-                Marshal.Copy(tablePtr, sd, 0, mterm * 5)
-                Marshal.Copy(tmeanPtr, tm, 0, maxt)
-                Marshal.Copy(ePtr, eMat, 0, maxt)
-                Marshal.Copy(imeanPtr, lsed, 0, mterm)
-                Marshal.Copy(semeanPtr, edtd, 0, mterm)
-                ' This buffer holds nblock + 1 values, one more than the number of blocks.
-                Marshal.Copy(bmeanPtr, trtmsd, 0, nblock + 1)
-                'output results
 
-                lifr = mterm
-                ResultsList.Items.Add("")
-                ResultsList.Items.Add("  ANOVA table")
-                ResultsList.Items.Add("   Source         df       SS         MS        F    Prob")
-                ResultsList.Items.Add("")
-                ' ss counts the rows placed before the effects: 1 when a Blocks row is printed,
-                ' otherwise 0.
-                ss = 0
-                If nblock > 1 Then
-                    ss = ss + 1
-                    prompt = " Blocks       "
-                    For j = 0 To 4
-                        prompt = prompt & Format(sd(0 + j), "   #0.00;  #-0.00")
+            ' The bounds on n and nfac match the fixed arrays: dep and res hold 54 values (0 to 53)
+            ' and ifr holds 2. Larger input would overflow them.
+            If n <= 54 And nblock <= 3 And nfac <= 2 Then
+
+
+                'read the values of the numbers of levels of factors
+                For j = 0 To nfac - 1
+                    'read current element of ifr
+                    Input(1, ifr(j))
+                Next j
+
+                ' The first call ends the line of factor levels, and the second skips the header line
+                ' before the dependent values.
+                prompt = LineInput(1)
+                prompt = LineInput(1)
+
+                'read the values of the dependent variable.
+                For j = 0 To n - 1
+                    'read current element of dep
+                    Input(1, dep(j))
+                Next j
+
+
+                'calculate the ANOVA table and the treatment means
+                irdf = 0
+
+                'Call g04cac
+                nag_declarations.g04cac(n, dep, nfac, ifr, nblock, inter, irdf, mterm, tablePtr _
+                , tmeanPtr, maxt, ePtr, imeanPtr, semeanPtr, bmeanPtr, res, ifail)
+                ' see if g04cac has worked
+                If ifail.code = nag_declarations.x04ncc("NE_NOERROR") Then
+                    'copy the output from g04cac to managed variables
+                    'so they can be manipulated by .net
+                    ReDim sd(mterm * 5 - 1)
+                    ' Every size comes from mterm and maxt as returned by g04cac. All copies must
+                    ' finish before g04czc frees these buffers.
+                    ReDim tm(maxt - 1)
+                    ReDim eMat(maxt - 1)
+                    ReDim lsed(mterm - 1)
+                    ReDim edtd(mterm - 1)
+                    ReDim trtmsd(nblock)
+                    ' The ANOVA table is mterm rows of 5 columns, stored row by row, so row r, column
+                    ' c is at r*5+c. For example, mterm = 4 gives 20 values.
+                    Marshal.Copy(tablePtr, sd, 0, mterm * 5)
+                    Marshal.Copy(tmeanPtr, tm, 0, maxt)
+                    Marshal.Copy(ePtr, eMat, 0, maxt)
+                    Marshal.Copy(imeanPtr, lsed, 0, mterm)
+                    Marshal.Copy(semeanPtr, edtd, 0, mterm)
+                    ' This buffer holds nblock + 1 values, one more than the number of blocks.
+                    Marshal.Copy(bmeanPtr, trtmsd, 0, nblock + 1)
+                    'output results
+
+                    lifr = mterm
+                    ResultsList.Items.Add("")
+                    ResultsList.Items.Add("  ANOVA table")
+                    ResultsList.Items.Add("   Source         df       SS         MS        F    Prob")
+                    ResultsList.Items.Add("")
+                    ' ss counts the rows placed before the effects: 1 when a Blocks row is printed,
+                    ' otherwise 0.
+                    ss = 0
+                    If nblock > 1 Then
+                        ss = ss + 1
+                        prompt = " Blocks       "
+                        For j = 0 To 4
+                            prompt = prompt & Format(sd(0 + j), "   #0.00;  #-0.00")
+                        Next j
+                        ResultsList.Items.Add(prompt)
+                    End If
+                    ' The last two table rows are Residual and Total, and the Blocks row comes first
+                    ' when present. For example, mterm = 5 with blocks gives 5 - 2 - 1 = 2 effects.
+                    ntreat = mterm - 2 - ss
+                    For k = 0 To ntreat - 1
+                        prompt = " Effect " & Str(k + 1) & "    "
+                        For j = 0 To 4
+                            prompt = prompt & Format(sd((ss + k) * 5 + j), "   #0.00;  #-0.00")
+                        Next j
+                        ResultsList.Items.Add(prompt)
+                    Next k
+                    prompt = " Residual     "
+                    ' The Residual row shows only df, SS and MS, and the Total row only df and SS.
+                    For j = 0 To 2
+                        prompt = prompt & Format(sd((mterm - 2) * 5 + j), "   #0.00;  #-0.00")
                     Next j
                     ResultsList.Items.Add(prompt)
+                    prompt = " Total        "
+                    For j = 0 To 1
+                        prompt = prompt & Format(sd((mterm - 1) * 5 + j), "   #0.00;  #-0.00")
+                    Next j
+                    ResultsList.Items.Add(prompt)
+
+                    ResultsList.Items.Add("")
+                    ResultsList.Items.Add("  Treatment means and standard errors")
+                    ResultsList.Items.Add("")
+
+                    ss = 0
+                    For k = 0 To ntreat - 1
+                        ' The values in lsed are used as running end positions in tm. Effect k prints
+                        ' tm(ss) to tm(lf - 1), and ss then moves to lf.
+                        lf = lsed(k)
+                        ResultsList.Items.Add(" Effect   " & Str(k + 1))
+                        ResultsList.Items.Add("")
+                        i = 1
+                        prompt = ""
+                        For j = ss To lf - 1
+                            prompt = prompt & Format(tm(j), "   #0.00;  #-0.00")
+                            ' Start a new line after every 8 means, but not after the last mean, so no
+                            ' empty line is written.
+                            If i Mod 8 = 0 And j < lf - 1 Then
+                                ResultsList.Items.Add(prompt)
+
+                                prompt = ""
+                            End If
+                            i = i + 1
+                        Next j
+                        ResultsList.Items.Add(prompt)
+
+                        ResultsList.Items.Add("")
+                        ResultsList.Items.Add(" SE of difference in means = " & Format(edtd(k), " #.##"))
+                        ResultsList.Items.Add("")
+
+                        ss = lf
+
+                    Next k
+                    'free workspace
+                    nag_declarations.g04czc(tablePtr, tmeanPtr, ePtr, imeanPtr, semeanPtr, bmeanPtr)
                 End If
-                ' The last two table rows are Residual and Total, and the Blocks row comes first
-                ' when present. For example, mterm = 5 with blocks gives 5 - 2 - 1 = 2 effects.
-                ntreat = mterm - 2 - ss
-                For k = 0 To ntreat - 1
-                    prompt = " Effect " & Str(k + 1) & "    "
-                    For j = 0 To 4
-                        prompt = prompt & Format(sd((ss + k) * 5 + j), "   #0.00;  #-0.00")
-                    Next j
-                    ResultsList.Items.Add(prompt)
-                Next k
-                prompt = " Residual     "
-                ' The Residual row shows only df, SS and MS, and the Total row only df and SS.
-                For j = 0 To 2
-                    prompt = prompt & Format(sd((mterm - 2) * 5 + j), "   #0.00;  #-0.00")
-                Next j
-                ResultsList.Items.Add(prompt)
-                prompt = " Total        "
-                For j = 0 To 1
-                    prompt = prompt & Format(sd((mterm - 1) * 5 + j), "   #0.00;  #-0.00")
-                Next j
-                ResultsList.Items.Add(prompt)
-
-                ResultsList.Items.Add("")
-                ResultsList.Items.Add("  Treatment means and standard errors")
-                ResultsList.Items.Add("")
-
-                ss = 0
-                For k = 0 To ntreat - 1
-                    ' The values in lsed are used as running end positions in tm. Effect k prints
-                    ' tm(ss) to tm(lf - 1), and ss then moves to lf.
-                    lf = lsed(k)
-                    ResultsList.Items.Add(" Effect   " & Str(k + 1))
-                    ResultsList.Items.Add("")
-                    i = 1
-                    prompt = ""
-                    For j = ss To lf - 1
-                        prompt = prompt & Format(tm(j), "   #0.00;  #-0.00")
-                        ' Start a new line after every 8 means, but not after the last mean, so no
-                        ' empty line is written.
-                        If i Mod 8 = 0 And j < lf - 1 Then
-                            ResultsList.Items.Add(prompt)
-
-                            prompt = ""
-                        End If
-                        i = i + 1
-                    Next j
-                    ResultsList.Items.Add(prompt)
-
-                    ResultsList.Items.Add("")
-                    ResultsList.Items.Add(" SE of difference in means = " & Format(edtd(k), " #.##"))
-                    ResultsList.Items.Add("")
-
-                    ss = lf
-
-                Next k
-                'free workspace
-                nag_declarations.g04czc(tablePtr, tmeanPtr, ePtr, imeanPtr, semeanPtr, bmeanPtr)
+            Else
+                ResultsList.Items.Add("Incorrect input value of n or nblock or nfac")
             End If
-        Else
-            ResultsList.Items.Add("Incorrect input value of n or nblock or nfac")
-        End If
 
-        ResultsList.Items.Add("")
+            ResultsList.Items.Add("")
 
-        ' Move the cursor to the end of the Results text   
-        ResultsList.SelectedIndex = ResultsList.Items.Count - 1
-
-        'close the data file
-        FileClose(1)
+            ' Move the cursor to the end of the Results text   
+            ResultsList.SelectedIndex = ResultsList.Items.Count - 1
+        Finally
+            'close the data file
+            FileClose(1)
+        End Try
 
     End Sub
 

@@ -46,6 +46,14 @@ Public Class g04cacFormTests
     End Sub
 
     <Fact>
+    Public Sub RunAfterAShortDataFileReadsTheNextFile()
+        Using form As New g04cacForm()
+            Assert.Throws(Of System.IO.EndOfStreamException)(Sub() Run(form, DataFile("18 0 2 2", "3 3", "12.1 14.3 15.0")))
+            Assert.Contains(" Total           17.00   93.77", Run(form, System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "g04cace.d")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RunWithoutBlocksListsNoBlocksRowAndEightMeansALine()
         Using form As New g04cacForm()
             Dim lines() As String = Run(form, DataFile("18 0 2 2", "3 3", Observations))
