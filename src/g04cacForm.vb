@@ -127,11 +127,11 @@ Friend Class g04cacForm
         Dim prompt As String
         Dim tmeanPtr As IntPtr
         Dim dep(53) As Double
-        Dim trtmsd() As Double
+        Dim bmean() As Double
         Dim eMat() As Double
-        Dim lsed() As Integer
-        Dim edtd() As Double
-        Dim sd() As Double
+        Dim imean() As Integer
+        Dim semean() As Double
+        Dim table() As Double
         Dim tm() As Double
 
         ReDim ifr(1)
@@ -209,23 +209,23 @@ Friend Class g04cacForm
                 If ifail.code = nag_declarations.x04ncc("NE_NOERROR") Then
                     'copy the output from g04cac to managed variables
                     'so they can be manipulated by .net
-                    ReDim sd(mterm * 5 - 1)
+                    ReDim table(mterm * 5 - 1)
                     ' Every size comes from mterm and maxt as returned by g04cac. All copies must
                     ' finish before g04czc frees these buffers.
                     ReDim tm(maxt - 1)
                     ReDim eMat(maxt - 1)
-                    ReDim lsed(mterm - 1)
-                    ReDim edtd(mterm - 1)
-                    ReDim trtmsd(nblock)
+                    ReDim imean(mterm - 1)
+                    ReDim semean(mterm - 1)
+                    ReDim bmean(nblock)
                     ' The ANOVA table is mterm rows of 5 columns, stored row by row, so row r, column
                     ' c is at r*5+c. For example, mterm = 4 gives 20 values.
-                    Marshal.Copy(tablePtr, sd, 0, mterm * 5)
+                    Marshal.Copy(tablePtr, table, 0, mterm * 5)
                     Marshal.Copy(tmeanPtr, tm, 0, maxt)
                     Marshal.Copy(ePtr, eMat, 0, maxt)
-                    Marshal.Copy(imeanPtr, lsed, 0, mterm)
-                    Marshal.Copy(semeanPtr, edtd, 0, mterm)
+                    Marshal.Copy(imeanPtr, imean, 0, mterm)
+                    Marshal.Copy(semeanPtr, semean, 0, mterm)
                     ' This buffer holds nblock + 1 values, one more than the number of blocks.
-                    Marshal.Copy(bmeanPtr, trtmsd, 0, nblock + 1)
+                    Marshal.Copy(bmeanPtr, bmean, 0, nblock + 1)
                     'output results
 
                     lifr = mterm
@@ -240,7 +240,7 @@ Friend Class g04cacForm
                         ss = ss + 1
                         prompt = " Blocks       "
                         For j = 0 To 4
-                            prompt = prompt & Format(sd(0 + j), "   #0.00;  #-0.00")
+                            prompt = prompt & Format(table(0 + j), "   #0.00;  #-0.00")
                         Next j
                         ResultsList.Items.Add(prompt)
                     End If
@@ -250,19 +250,19 @@ Friend Class g04cacForm
                     For k = 0 To ntreat - 1
                         prompt = " Effect " & Str(k + 1) & "    "
                         For j = 0 To 4
-                            prompt = prompt & Format(sd((ss + k) * 5 + j), "   #0.00;  #-0.00")
+                            prompt = prompt & Format(table((ss + k) * 5 + j), "   #0.00;  #-0.00")
                         Next j
                         ResultsList.Items.Add(prompt)
                     Next k
                     prompt = " Residual     "
                     ' The Residual row shows only df, SS and MS, and the Total row only df and SS.
                     For j = 0 To 2
-                        prompt = prompt & Format(sd((mterm - 2) * 5 + j), "   #0.00;  #-0.00")
+                        prompt = prompt & Format(table((mterm - 2) * 5 + j), "   #0.00;  #-0.00")
                     Next j
                     ResultsList.Items.Add(prompt)
                     prompt = " Total        "
                     For j = 0 To 1
-                        prompt = prompt & Format(sd((mterm - 1) * 5 + j), "   #0.00;  #-0.00")
+                        prompt = prompt & Format(table((mterm - 1) * 5 + j), "   #0.00;  #-0.00")
                     Next j
                     ResultsList.Items.Add(prompt)
 
@@ -272,9 +272,9 @@ Friend Class g04cacForm
 
                     ss = 0
                     For k = 0 To ntreat - 1
-                        ' The values in lsed are used as running end positions in tm. Effect k prints
+                        ' The values in imean are used as running end positions in tm. Effect k prints
                         ' tm(ss) to tm(lf - 1), and ss then moves to lf.
-                        lf = lsed(k)
+                        lf = imean(k)
                         ResultsList.Items.Add(" Effect   " & Str(k + 1))
                         ResultsList.Items.Add("")
                         i = 1
@@ -293,7 +293,7 @@ Friend Class g04cacForm
                         ResultsList.Items.Add(prompt)
 
                         ResultsList.Items.Add("")
-                        ResultsList.Items.Add(" SE of difference in means = " & Format(edtd(k), " #.##"))
+                        ResultsList.Items.Add(" SE of difference in means = " & Format(semean(k), " #.##"))
                         ResultsList.Items.Add("")
 
                         ss = lf
