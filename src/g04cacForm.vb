@@ -119,7 +119,7 @@ Friend Class g04cacForm
         Dim ifail As nag_declarations.NagError
         Dim k As Integer
         Dim imeanPtr As IntPtr
-        Dim inter, lifr, j, ss, lf As Integer
+        Dim inter, lifr, j, start, finish As Integer
         Dim ifr() As Integer
         Dim maxt, mterm, n, nblock, nfac, ntreat, irdf, i As Integer
         Dim res(53) As Double
@@ -233,11 +233,11 @@ Friend Class g04cacForm
                     ResultsList.Items.Add("  ANOVA table")
                     ResultsList.Items.Add("   Source         df       SS         MS        F    Prob")
                     ResultsList.Items.Add("")
-                    ' ss counts the rows placed before the effects: 1 when a Blocks row is printed,
+                    ' start counts the rows placed before the effects: 1 when a Blocks row is printed,
                     ' otherwise 0.
-                    ss = 0
+                    start = 0
                     If nblock > 1 Then
-                        ss = ss + 1
+                        start = start + 1
                         prompt = " Blocks       "
                         For j = 0 To 4
                             prompt = prompt & Format(table(0 + j), "   #0.00;  #-0.00")
@@ -246,11 +246,11 @@ Friend Class g04cacForm
                     End If
                     ' The last two table rows are Residual and Total, and the Blocks row comes first
                     ' when present. For example, mterm = 5 with blocks gives 5 - 2 - 1 = 2 effects.
-                    ntreat = mterm - 2 - ss
+                    ntreat = mterm - 2 - start
                     For k = 0 To ntreat - 1
                         prompt = " Effect " & Str(k + 1) & "    "
                         For j = 0 To 4
-                            prompt = prompt & Format(table((ss + k) * 5 + j), "   #0.00;  #-0.00")
+                            prompt = prompt & Format(table((start + k) * 5 + j), "   #0.00;  #-0.00")
                         Next j
                         ResultsList.Items.Add(prompt)
                     Next k
@@ -270,20 +270,20 @@ Friend Class g04cacForm
                     ResultsList.Items.Add("  Treatment means and standard errors")
                     ResultsList.Items.Add("")
 
-                    ss = 0
+                    start = 0
                     For k = 0 To ntreat - 1
                         ' The values in imean are used as running end positions in tm. Effect k prints
-                        ' tm(ss) to tm(lf - 1), and ss then moves to lf.
-                        lf = imean(k)
+                        ' tm(start) to tm(finish - 1), and start then moves to finish.
+                        finish = imean(k)
                         ResultsList.Items.Add(" Effect   " & Str(k + 1))
                         ResultsList.Items.Add("")
                         i = 1
                         prompt = ""
-                        For j = ss To lf - 1
+                        For j = start To finish - 1
                             prompt = prompt & Format(tm(j), "   #0.00;  #-0.00")
                             ' Start a new line after every 8 means, but not after the last mean, so no
                             ' empty line is written.
-                            If i Mod 8 = 0 And j < lf - 1 Then
+                            If i Mod 8 = 0 And j < finish - 1 Then
                                 ResultsList.Items.Add(prompt)
 
                                 prompt = ""
@@ -296,7 +296,7 @@ Friend Class g04cacForm
                         ResultsList.Items.Add(" SE of difference in means = " & Format(semean(k), " #.##"))
                         ResultsList.Items.Add("")
 
-                        ss = lf
+                        start = finish
 
                     Next k
                     'free workspace
