@@ -1,5 +1,3 @@
-Imports System.math
-Imports System.Text
 Imports System.Runtime.InteropServices
 
 Friend Class g04cacForm
@@ -115,11 +113,10 @@ Friend Class g04cacForm
     Private Sub runButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles runButton.Click
 
         Dim bmeanPtr, ePtr As IntPtr
-        Dim encoding As System.Text.ASCIIEncoding
         Dim ifail As nag_declarations.NagError
         Dim k As Integer
         Dim imeanPtr As IntPtr
-        Dim inter, lifr, j, start, finish As Integer
+        Dim inter, j, start, finish As Integer
         Dim ifr() As Integer
         Dim maxt, mterm, n, nblock, nfac, ntreat, irdf, i As Integer
         Dim res(53) As Double
@@ -135,8 +132,6 @@ Friend Class g04cacForm
         Dim tm() As Double
 
         ReDim ifr(1)
-
-        encoding = New System.Text.ASCIIEncoding
 
         ifail.dnprint = nag_declarations.Nag_Boolean.Nag_TRUE
 
@@ -228,7 +223,6 @@ Friend Class g04cacForm
                     Marshal.Copy(bmeanPtr, bmean, 0, nblock + 1)
                     'output results
 
-                    lifr = mterm
                     ResultsList.Items.Add("")
                     ResultsList.Items.Add("  ANOVA table")
                     ResultsList.Items.Add("   Source         df       SS         MS        F    Prob")
